@@ -270,7 +270,6 @@ Partial Class frmActivate
         'frmActivate
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.ClientSize = New System.Drawing.Size(402, 302)
         Me.ControlBox = False
         Me.Controls.Add(Me.rbnActivate)
         Me.Controls.Add(Me.rbnDemo)
@@ -288,6 +287,7 @@ Partial Class frmActivate
         Me.Name = "frmActivate"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Rhapzodé Activation"
+        Me.ClientSize = New System.Drawing.Size(402, 302)
         Me.TopMost = True
         Me.grpDetails.ResumeLayout(False)
         Me.grpDetails.PerformLayout()
