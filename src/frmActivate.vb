@@ -39,18 +39,18 @@ Public Class frmActivate
         cecSerialNo.License = cleLicense
 
         ' Loads any existing licence so its stored Name, Company and Email can prefill the fields;
-        ' other keys are ignored.
+        ' other keys are ignored. A StringDictionary holds its keys lower-cased.
         cleLicense.VerifyLicense(False)
         lstFields = cleLicense.CustomData
 
         If Not lstFields Is Nothing Then
             For Each lstKey In lstFields.Keys
                 Select Case lstKey
-                    Case "Name"
+                    Case "name"
                         txtName.Text = lstFields("Name")
-                    Case "Company"
+                    Case "company"
                         txtCompany.Text = lstFields("Company")
-                    Case "Email"
+                    Case "email"
                         txtEmail.Text = lstFields("Email")
                 End Select
             Next
