@@ -89,8 +89,8 @@ Public Class ActivationDialogTests
             Assert.True(handle(InstallErrorResults.ResourceMissing))
             Assert.Equal(dialog.cleLicense.GetResultDescription(InstallErrorResults.ResourceMissing), dialog.InstallException.Message)
 
-            Assert.True(handle(CType(150, InstallErrorResults)))
-            Assert.Equal("Error occurred during installation: 150", dialog.InstallException.Message)
+            Assert.True(handle(CType(100, InstallErrorResults)))
+            Assert.Equal("Error occurred during installation: 100", dialog.InstallException.Message)
 
             dialog.butActivate.Enabled = False
             dialog.butCancel.Enabled = False

@@ -1,7 +1,7 @@
 Public Class InstallerTests
 
-    ''' <summary>Runs show, which opens the dialog modally, and answers the dialog once it is up.</summary>
-    Friend Shared Function AnswerDialog(show As Action, answer As Action(Of frmActivate)) As frmActivate
+    ''' <summary>Installs as the host does and answers the dialog that Install opens once it is up.</summary>
+    Private Shared Function Install(state As Hashtable, answer As Action(Of frmActivate)) As frmActivate
         Dim dialog As frmActivate = Nothing
         Using timer As New Timer With {.Interval = 50}
             AddHandler timer.Tick, Sub()
@@ -12,7 +12,7 @@ Public Class InstallerTests
                                        End If
                                    End Sub
             timer.Start()
-            show()
+            Call New LicenseInstaller().Install(state)
         End Using
         Return dialog
     End Function
@@ -20,7 +20,7 @@ Public Class InstallerTests
     <Fact>
     Public Sub Install_AnsweredWithTrial_EndsAsDemoAndRecordsNothing()
         Dim state As New Hashtable
-        Dim dialog = AnswerDialog(Sub() Call New LicenseInstaller().Install(state), Sub(d) d.butActivate.PerformClick())
+        Dim dialog = Install(state, Sub(d) d.butActivate.PerformClick())
 
         Assert.Equal("Trial", dialog.butActivate.Text)
         Assert.Equal(DialogResult.OK, dialog.DialogResult)
@@ -31,7 +31,7 @@ Public Class InstallerTests
     <Fact>
     Public Sub Install_AnsweredWithCancel_HoldsTheCancellationAndRecordsNothing()
         Dim state As New Hashtable
-        Dim dialog = AnswerDialog(Sub() Call New LicenseInstaller().Install(state), Sub(d) d.butCancel.PerformClick())
+        Dim dialog = Install(state, Sub(d) d.butCancel.PerformClick())
 
         Assert.Equal(DialogResult.Cancel, dialog.DialogResult)
         Assert.Equal("Installation cancelled by user.", dialog.InstallException.Message)
