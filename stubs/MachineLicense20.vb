@@ -70,7 +70,10 @@ Namespace Desaware.MachineLicense20
         End Function
     End Class
 
-    ''' <summary>The serial entry: its first child is the TextBox where the code is typed, upper-cased.</summary>
+    ''' <summary>
+    ''' The serial entry: its first child is the TextBox where the code is typed, upper-cased. It has
+    ''' no paste of its own: the dialog types a pasted serial in itself.
+    ''' </summary>
     Public Class CodeEntryControl
         Inherits UserControl
 
