@@ -237,7 +237,6 @@ Public Class frmActivate
 
             cecSerialNo.License = cleLicense
             cBlnDemoVersion = False
-            Dim lstrDetails As New System.Text.StringBuilder
             Me.Cursor = Cursors.WaitCursor
             cleLicense.ResourceName = "Evvevex_Pro"
             liActivateResult = cleLicense.InstallLicense(cecSerialNo.InstallCode)
