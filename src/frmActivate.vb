@@ -304,30 +304,30 @@ Public Class frmActivate
         runActivation(-1)
     End Sub
 
-    Private Sub cmdCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCancel.Click
+    Private Sub butCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCancel.Click
         ' The installer receives the cancellation through InstallException.
         cIEnException = New InstallException("Installation cancelled by user.")
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub txtName_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
+    Private Sub txtName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
         If rbnActivate.Checked Then validateDetails()
     End Sub
 
-    Private Sub txtCompany_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCompany.TextChanged
+    Private Sub txtCompany_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCompany.TextChanged
         If rbnActivate.Checked Then validateDetails()
     End Sub
 
-    Private Sub txtEmail_EditValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEmail.TextChanged
+    Private Sub txtEmail_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtEmail.TextChanged
         If rbnActivate.Checked Then validateDetails()
     End Sub
 
-    Private Sub rbnDemo_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnDemo.CheckedChanged
+    Private Sub rbnDemo_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnDemo.CheckedChanged
         butActivate.Text = "Trial"
         validateDetails()
     End Sub
 
-    Private Sub rbnActivate_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnActivate.CheckedChanged
+    Private Sub rbnActivate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbnActivate.CheckedChanged
         butActivate.Text = "Activate"
         grpDetails.Enabled = rbnActivate.Checked
         validateDetails()
