@@ -2,7 +2,10 @@
 ' only the members the dialog calls, built on the WinForms controls that run under Mono.
 Namespace DevExpress.XtraEditors
 
-    ''' <summary>A push button whose ToolTip shows through its ToolTipController.</summary>
+    ''' <summary>
+    ''' A push button whose ToolTip shows through its ToolTipController. The designer sets its
+    ''' ToolTipIconType after the controller, so that is only stored (as on a CheckEdit).
+    ''' </summary>
     Public Class SimpleButton
         Inherits Button
 
@@ -12,7 +15,6 @@ Namespace DevExpress.XtraEditors
         Public WriteOnly Property ToolTipController As Utils.ToolTipController
             Set(value As Utils.ToolTipController)
                 value.SetToolTip(Me, ToolTip)
-                value.SetToolTipIconType(Me, ToolTipIconType)
             End Set
         End Property
     End Class
@@ -45,7 +47,6 @@ Namespace DevExpress.XtraEditors
         Public WriteOnly Property ToolTipController As Utils.ToolTipController
             Set(value As Utils.ToolTipController)
                 value.SetToolTip(Me, ToolTip)
-                value.SetToolTipIconType(Me, ToolTipIconType)
             End Set
         End Property
     End Class
